@@ -217,7 +217,7 @@ Partial Public Class frmJPGViewer
         lblEditSave.Visible = False
     End Sub
 
-    Private Sub objPicRefrashJPG2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub objPicRefrashJPG2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles objPicRefrashJPG2.Click
         Call objPicRefrashJPG_Click(eventSender, eventArgs)
     End Sub
 
@@ -384,7 +384,7 @@ Partial Public Class frmJPGViewer
             ChkInfo.BackColor = Me.BackColor
         End If
     End Sub
-    Private Sub ChkMap_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ChkMap_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChkMap.CheckedChanged
         If mbolEvents Then Exit Sub
         mbolEvents = True
         If ChkMap.Checked Then
@@ -411,7 +411,7 @@ Partial Public Class frmJPGViewer
         mbolEvents = False
     End Sub
 
-    Private Sub chkSlideShow_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkSlideShow_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles chkSlideShow.CheckedChanged
         ' Guards against this handler re-entering itself while DoEvents processes pending
         ' messages.
         If mbolSlideShow Then Exit Sub
@@ -496,7 +496,7 @@ Partial Public Class frmJPGViewer
         lblEditSave.Visible = True
     End Sub
 
-    Private Sub CmdUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub CmdUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdUp.Click
         Dim dblScale As Single
         dblScale = pIn2Number(txtScale.Text)
         ' A zero or unreadable scale is left unchanged. Each click adds 0.5, for example 1.25
@@ -505,7 +505,7 @@ Partial Public Class frmJPGViewer
         txtScale.Text = (dblScale + 0.5).ToString("0.000")
     End Sub
 
-    Private Sub cmdDown_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdDown_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDown.Click
         Dim dblScale As Single
         dblScale = pIn2Number(txtScale.Text)
         If dblScale = 0 Then Exit Sub

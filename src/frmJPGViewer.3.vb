@@ -41,7 +41,7 @@ Partial Public Class frmJPGViewer
         ResizeJPGFile(sngPercent, txtFileJPG.Text.Trim())
         '
     End Sub
-    Private Sub cmdResizeSaveAll_Click(eventSender As Object, eventArgs As EventArgs)
+    Private Sub cmdResizeSaveAll_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdResizeSaveAll.Click
         'フォルダ内一括リサイズ
         Dim sngPercent As Integer = pIn2Numeric(txtPercent.Text)
         Dim strMsg As String = "%は、1～99の範囲です."
@@ -242,7 +242,7 @@ Partial Public Class frmJPGViewer
         pShowMessageLabel(Me, lblMessage, True, "変換中です...", 3)
         ' Converts the current file and refreshes the list with both png and jpg files, so the new
         ' copy appears.
-        SaveJPGChange("_conv", True)
+        SaveJPGChange("conv", True)
         pShowMessageLabel(Me, lblMessage, True, "ファイルリスト更新中です...", 3)
         SetFolderToFileList(txtFolder.Text, "png,jpg")
         pShowMessageLabel(Me, lblMessage, False, "ファイルリスト更新中です...", 3)
@@ -460,7 +460,7 @@ Partial Public Class frmJPGViewer
         mbolBoxStart = False
         Exit Sub
     End Sub
-    Private Sub objTimer_Tick(eventSender As Object, eventArgs As EventArgs)
+    Private Sub objTimer_Tick(eventSender As Object, eventArgs As EventArgs) Handles objTimer.Tick
         If lstFileJPG.Items.Count = 0 Then Exit Sub
         ' Nothing happens until mNextTime has passed, so the slide interval comes from
         ' mintNextInterval and not from the timer's own interval.

@@ -635,14 +635,14 @@ Partial Public Class frmJPGViewer
                 strPathFile = basFile.pAdd_PathFile(strFolder, lstFileJPG.Items(intSeq))
                 txtFileJPG.Text = strPathFile
                 Call JPGView(strPathFile, False)
-                Call SaveJPGChange("_conv", True)
+                Call SaveJPGChange("conv", True)
                 ' The stop flag is checked only after a file is saved. The DoEvents above lets
                 ' other UI events run between files.
                 If mbolStop = True Then
                     Exit For
                 End If
             Next
-            mbolEvents = True
+            mbolEvents = False
 
             If mbolStop = True Then
                 strMsg = "変換処理を中止しました."

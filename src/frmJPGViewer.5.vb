@@ -146,6 +146,7 @@ Partial Public Class frmJPGViewer
         Dim intH As Integer = basComm.pIn2Number(Me.txtJPGHeight.Text) * (intNum / 100)        '高さ
         Dim strMessage As String = ""                               'MessageBox表示文字列
 
+        If ChkSpaceNum(intNum) = eRetCode.failed Then Exit Sub
         Try
             If bolTop Then
                 '上書き
@@ -665,7 +666,7 @@ Partial Public Class frmJPGViewer
 
     Private Function ResizeJPGFile(ByVal intPercent As Integer, ByVal strFileJPG As String) As basComm.eRetCode
         Dim enumRtn As basComm.eRetCode = basComm.eRetCode.ok           'return
-        Dim strFileJPGORG As String = Me.txtFileJPG.Text            '[in] イメージファイル名
+        Dim strFileJPGORG As String = strFileJPG            '[in] イメージファイル名
         Dim strFileMemo As String = strFileJPG
         Dim strFilePath As String = strFileJPG
         ' The percentage goes into the name with two digits, e.g. 5 gives "05" and 25 gives "25".
@@ -714,6 +715,9 @@ Partial Public Class frmJPGViewer
         Dim strName As String = basFile.pGetFileName2NoExtendNet(Me.txtFileJPG.Text)   'ファイル名(拡張子なし) 
         Dim strPath As String = basFile.pGetFilePathName2PathNameNet(Me.txtFileJPG.Text)
         Dim strExt As String = basFile.pGetFileName2ExtendNameNet(Me.txtFileJPG.Text)
+        ' png ⇒ jpg ("conv") writes a JPEG named name_conv.jpg.
+        Dim bolConvJPG As Boolean = (strFileAdd = "conv")
+        If bolConvJPG Then strExt = "jpg"
 
         ' The copy goes next to the original as name_suffix.ext, e.g. IMG_1.jpg with "edit"
         ' becomes IMG_1_edit.jpg.
@@ -747,7 +751,7 @@ Partial Public Class frmJPGViewer
 
         Else
             Try
-                Me.objPic.Image.Save(strFileSave)
+                Me.objPic.Image.Save(strFileSave, If(bolConvJPG, ImageFormat.Jpeg, Me.objPic.Image.RawFormat))
                 ' The view now points at the saved copy, so saving again adds a further suffix,
                 ' e.g. IMG_1_edit.jpg then IMG_1_edit_edit.jpg.
                 Me.txtFileJPG.Text = strFileSave

@@ -8,6 +8,13 @@ Partial Public Class frmJPGViewer
 
     '** 変数 **'
 
+    '** 前・次の移動 **'
+    Private Enum enumNextPrev
+        eCurr
+        eNext
+        ePrev
+    End Enum
+
     '** スライドショウを実行中かを記録 **'
 
     '** GoogleMApアドレス・緯度経度 **'
