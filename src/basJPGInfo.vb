@@ -42,7 +42,8 @@ Module basJPGInfo
             Dim objFile As New FileInfo(strFile)
             rInfo.infF.Size = objFile.Length
             rInfo.datPhoto = objFile.LastWriteTime
-            Using fs As New FileStream(strFile, FileMode.Open, FileAccess.Read), img As Image = Image.FromStream(fs)
+            ' FromFile: libgdiplus gives the EXIF tags only for an image read from a file.
+            Using img As Image = Image.FromFile(strFile)
                 rInfo.intHeight = img.Height
                 rInfo.intWidth = img.Width
                 For Each objItem As PropertyItem In img.PropertyItems

@@ -35,7 +35,7 @@ Module basYahooAPI
         'リクエストURL作成
         url = "https://map.yahooapis.jp/geoapi/V1/reverseGeoCoder?"
         '環境変数 IXLAVEL_GEOCODER_URL があればそのアドレスに問い合わせる(テスト・代替サーバー用)
-        If Environment.GetEnvironmentVariable("IXLAVEL_GEOCODER_URL") <> "" Then url = Environment.GetEnvironmentVariable("IXLAVEL_GEOCODER_URL")
+        If Environment.GetEnvironmentVariable("IXLAVEL_GEOCODER_URL") <> "" Then url = Environment.GetEnvironmentVariable("IXLAVEL_GEOCODER_URL") & "?"
         url = url & "&lat=" & dblIdo.ToString
         url = url & "&lon=" & dblKeido.ToString
         url = url & "&appid=" & mAPP_ID

@@ -301,7 +301,8 @@ Partial Public Class frmJPGViewer
             strFileJPG = txtFileJPG.Text
             If strFileJPG.Length = 0 Then Exit Sub
             objImg2 = New Bitmap(strFileJPG)
-            Clipboard.SetImage(objImg2)
+            ' A copy goes on the clipboard: Mono's clipboard holds the image itself until it is pasted.
+            Clipboard.SetImage(New Bitmap(objImg2))
             objImg2.Dispose()
         Catch ex As Exception
             strErr = "ClipBordへの貼り付けに失敗しました." & vbCrLf & " " & ex.Message & vbCrLf & "のエラーがありました."
@@ -510,7 +511,7 @@ Partial Public Class frmJPGViewer
         dblScale = pIn2Number(txtScale.Text)
         If dblScale = 0 Then Exit Sub
         ' The scale never drops below 0.5. For example, 0.3 minus 0.5 gives 0.5.
-        If dblScale - 0.5 < 0 Then
+        If dblScale - 0.5 < 0.5 Then
             txtScale.Text = 0.5
         Else
             txtScale.Text = (dblScale - 0.5).ToString("0.000")

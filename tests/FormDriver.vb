@@ -4,6 +4,8 @@ Imports System.Reflection
 ''' Drives frmJPGViewer in a test: a temporary folder for the photos and the settings
 ''' (XDG_CONFIG_HOME, which Mono's ApplicationData follows), the form shown through its own code,
 ''' and a timer that closes each message box, recording its text and answering Yes or OK.
+''' From_DragDrop first reads the attributes of C:\, so the test runs in its folder, which holds a
+''' directory of that name, the stand-in for the Windows drive.
 ''' </summary>
 Friend Class FormDriver
     Implements IDisposable
@@ -18,6 +20,8 @@ Friend Class FormDriver
         Folder = Path.Combine(Path.GetTempPath(), "ixlaVelTest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
+        Directory.CreateDirectory(Path.Combine(Folder, "C:\"))
+        Environment.CurrentDirectory = Folder
         mCloser.Start()
     End Sub
 
@@ -96,6 +100,51 @@ Friend Class FormDriver
         Return strFile
     End Function
 
+    ''' <summary>
+    ''' A JPEG photo with the EXIF tags a camera writes: the model, the date taken and the GPS
+    ''' position (north and east), which libgdiplus gives back as PropertyItems.
+    ''' </summary>
+    Public Function ExifPhoto(ByVal strName As String, ByVal strModel As String, ByVal strDate As String, ByVal dblLat As Double, ByVal dblLon As Double) As String
+        Dim strFile As String = Photo(strName, Color.Teal, 320, 240)
+        Dim objAscii = Function(s As String) Text.Encoding.ASCII.GetBytes(s & vbNullChar)
+        Dim objDegree = Function(dbl As Double) New Integer() {Int(dbl), 1, Int(dbl * 60) Mod 60, 1, CInt((dbl * 3600 Mod 60) * 100), 100}.SelectMany(Function(i) BitConverter.GetBytes(i)).ToArray()
+        ' IFD0 at 8 (3 entries), the Exif IFD at 50 (1 entry), the GPS IFD at 68 (4 entries), data from 122.
+        Dim objIfds()() As Object = {
+            New Object() {&H110, 2, objAscii(strModel), &H8769, 4, BitConverter.GetBytes(50), &H8825, 4, BitConverter.GetBytes(68)},
+            New Object() {&H9003, 2, objAscii(strDate)},
+            New Object() {1, 2, objAscii("N"), 2, 5, objDegree(dblLat), 3, 2, objAscii("E"), 4, 5, objDegree(dblLon)}}
+        Dim objTiff As New MemoryStream, objData As New MemoryStream
+        Dim w As New BinaryWriter(objTiff)
+        w.Write(New Byte() {&H49, &H49, &H2A, 0, 8, 0, 0, 0})
+        For Each objIfd() As Object In objIfds
+            w.Write(CUShort(objIfd.Length \ 3))
+            For i As Integer = 0 To objIfd.Length - 1 Step 3
+                Dim bytValue() As Byte = objIfd(i + 2)
+                w.Write(CUShort(objIfd(i)))
+                w.Write(CUShort(objIfd(i + 1)))
+                w.Write(If(CInt(objIfd(i + 1)) = 5, bytValue.Length \ 8, If(CInt(objIfd(i + 1)) = 4, 1, bytValue.Length)))
+                If bytValue.Length <= 4 Then
+                    w.Write(bytValue.Concat(New Byte(3 - bytValue.Length) {}).ToArray())
+                Else
+                    w.Write(CInt(122 + objData.Length))
+                    objData.Write(bytValue, 0, bytValue.Length)
+                End If
+            Next
+            w.Write(0)
+        Next
+        objData.WriteTo(objTiff)
+        Dim bytJpeg() As Byte = File.ReadAllBytes(strFile)
+        Dim intLength As Integer = objTiff.Length + 8
+        Dim bytApp1() As Byte = New Byte() {&HFF, &HE1, intLength \ 256, intLength Mod 256, &H45, &H78, &H69, &H66, 0, 0}.Concat(objTiff.ToArray()).ToArray()
+        File.WriteAllBytes(strFile, bytJpeg.Take(2).Concat(bytApp1).Concat(bytJpeg.Skip(2)).ToArray())
+        Return strFile
+    End Function
+
+    ''' <summary>Whether two colours are the same but for JPEG's small losses.</summary>
+    Public Shared Function Near(ByVal objA As Color, ByVal objB As Color) As Boolean
+        Return Math.Abs(CInt(objA.R) - objB.R) < 12 AndAlso Math.Abs(CInt(objA.G) - objB.G) < 12 AndAlso Math.Abs(CInt(objA.B) - objB.B) < 12
+    End Function
+
     ''' <summary>The colour of a pixel of the shown picture, at a fraction of its width and height.</summary>
     Public Function Pixel(ByVal sngX As Single, ByVal sngY As Single) As Color
         Dim bmp As Bitmap = Form.objPic.Image
@@ -123,6 +172,7 @@ Friend Class FormDriver
         If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.Close()
         Pump(100)
         mCloser.Stop()
+        Environment.CurrentDirectory = Path.GetTempPath()
         Try
             Directory.Delete(Folder, True)
         Catch ex As Exception
