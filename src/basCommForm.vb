@@ -78,15 +78,14 @@ Module basCommForm
     End Sub
 
     ''' <summary>
-    ''' リストボックスに追加する.bolNoEmpty:空白は追加しない,bolSelect:追加した項目を選択,bolNoRepeat:同じ項目は追加しない.
-    ''' 他のフラグは呼び出し元が常にFalseで、ここでは使わない.
+    ''' リストボックスに追加する.bolNoEmpty:空白は追加しない,bolNoRepeat:同じ項目は追加しない.
+    ''' 他のフラグはここでは使わない.
     ''' </summary>
-    Public Sub pAddListBoxItem(ByVal strItem As String, ByVal objList As ListBox, ByVal bolNoEmpty As Boolean, ByVal bolFlag2 As Boolean, ByVal bolSelect As Boolean,
+    Public Sub pAddListBoxItem(ByVal strItem As String, ByVal objList As ListBox, ByVal bolNoEmpty As Boolean, ByVal bolFlag2 As Boolean, ByVal bolFlag3 As Boolean,
                                ByVal bolFlag4 As Boolean, ByVal bolFlag5 As Boolean, ByVal bolFlag6 As Boolean, ByVal bolNoRepeat As Boolean)
         If bolNoEmpty AndAlso strItem.Trim.Length = 0 Then Exit Sub
-        Dim intIdx As Integer = objList.Items.IndexOf(strItem)
-        If intIdx = -1 OrElse Not bolNoRepeat Then intIdx = objList.Items.Add(strItem)
-        If bolSelect Then objList.SelectedIndex = intIdx
+        If bolNoRepeat AndAlso objList.Items.Contains(strItem) Then Exit Sub
+        objList.Items.Add(strItem)
     End Sub
 
     ''' <summary>
