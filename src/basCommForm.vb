@@ -116,6 +116,7 @@ Module basCommForm
     ''' エクスプローラーでフォルダを開く
     ''' </summary>
     Public Sub pOpenExploer(ByVal strFolder As String)
-        Process.Start("explorer.exe", """" & strFolder & """")
+        ' A backslash before the closing quote would escape it ("C:\"), so a trailing one is doubled.
+        Process.Start("explorer.exe", """" & strFolder & If(strFolder.EndsWith("\"), "\", "") & """")
     End Sub
 End Module

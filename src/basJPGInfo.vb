@@ -117,18 +117,18 @@ Module basJPGInfo
     ''' 明るさを変えた画像.intBrightness:-100～100(0は変化なし、マイナスは暗く、プラスは明るく)
     ''' </summary>
     Public Function pJPGBrightness(ByVal imgOrg As Image, ByVal intBrightness As Integer) As Image
-        Dim bmp As New Bitmap(imgOrg.Width, imgOrg.Height)
-        Dim sngAdd As Single = intBrightness / 100
-        Dim objMatrix As New ColorMatrix(New Single()() {
-            New Single() {1, 0, 0, 0, 0},
-            New Single() {0, 1, 0, 0, 0},
-            New Single() {0, 0, 1, 0, 0},
-            New Single() {0, 0, 0, 1, 0},
-            New Single() {sngAdd, sngAdd, sngAdd, 0, 1}})
-        Using objAttr As New ImageAttributes, g As Graphics = Graphics.FromImage(bmp)
-            objAttr.SetColorMatrix(objMatrix)
-            g.DrawImage(imgOrg, New Rectangle(0, 0, bmp.Width, bmp.Height), 0, 0, imgOrg.Width, imgOrg.Height, GraphicsUnit.Pixel, objAttr)
-        End Using
+        ' Each colour byte moves by intBrightness% of 255 and stops at 0 and 255. A ColorMatrix's
+        ' translation row would wrap below 0 under libgdiplus, so the bytes are changed here.
+        Dim bmp As New Bitmap(imgOrg)
+        Dim intAdd As Integer = CInt(intBrightness * 255 / 100)
+        Dim objData As BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb)
+        Dim bytPixels(objData.Stride * bmp.Height - 1) As Byte
+        Runtime.InteropServices.Marshal.Copy(objData.Scan0, bytPixels, 0, bytPixels.Length)
+        For i As Integer = 0 To bytPixels.Length - 1
+            If i Mod 4 <> 3 Then bytPixels(i) = Math.Min(255, Math.Max(0, bytPixels(i) + intAdd))
+        Next
+        Runtime.InteropServices.Marshal.Copy(bytPixels, 0, objData.Scan0, bytPixels.Length)
+        bmp.UnlockBits(objData)
         Return bmp
     End Function
 End Module

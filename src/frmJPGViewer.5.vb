@@ -58,7 +58,10 @@ Partial Public Class frmJPGViewer
 
             objPic.Height = intPicHperW
             objPic.Width = intPicPerH
-            objPic.Image = System.Drawing.Image.FromStream(FS)      '画像をPictureBoxに表示
+            ' Mono draws a decoded JPEG as nothing in a box of its very size; a Bitmap made from it is drawn.
+            Using img As Image = System.Drawing.Image.FromStream(FS)
+                objPic.Image = New Bitmap(img)                      '画像をPictureBoxに表示
+            End Using
             FS.Close()
             objPic.Refresh()
         Catch ex As Exception

@@ -37,22 +37,23 @@ Public Class EditTests
         End Using
     End Sub
 
-    ' Job 14: the brightness trackbar darkens or lightens the picture; 保存 writes
-    ' name_Britness(N).jpg; with no change it is refused.
+    ' Job 14: the brightness trackbar moves each colour up or down, stopping at 255 and at 0 (a
+    ' dark channel must not wrap round to a bright one); 保存 writes name_Britness(N).jpg; with no
+    ' change it is refused.
     <Fact>
     Public Sub BrightnessChangesAndSaves()
         Using d As New FormDriver
-            Dim f As frmJPGViewer = d.OpenWith(d.Photo("a.jpg", Color.FromArgb(128, 128, 128)))
+            Dim f As frmJPGViewer = d.OpenWith(d.Photo("a.jpg", Color.FromArgb(10, 128, 240)))
             Assert.True(f.objBrightness.Visible)
             f.cmdSaveBritness.PerformClick()
             Assert.Equal("明るさの調整がされていません.", d.LastMessage())
-            f.objBrightness.Value = -50
-            Assert.True(d.Pixel(0.5, 0.5).R < 40)
             f.objBrightness.Value = 20
-            Assert.True(d.Pixel(0.5, 0.5).R > 160)
+            Assert.True(FormDriver.Near(Color.FromArgb(61, 179, 255), d.Pixel(0.5, 0.5)))
+            f.objBrightness.Value = -10
+            Assert.True(FormDriver.Near(Color.FromArgb(0, 102, 214), d.Pixel(0.5, 0.5)))
             f.cmdSaveBritness.PerformClick()
-            Using img As New Bitmap(Path.Combine(d.Folder, "a_Britness(20).jpg"))
-                Assert.True(img.GetPixel(10, 10).R > 160)
+            Using img As New Bitmap(Path.Combine(d.Folder, "a_Britness(-10).jpg"))
+                Assert.True(FormDriver.Near(Color.FromArgb(0, 102, 214), img.GetPixel(10, 10)))
             End Using
         End Using
     End Sub

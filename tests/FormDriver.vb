@@ -4,8 +4,8 @@ Imports System.Reflection
 ''' Drives frmJPGViewer in a test: a temporary folder for the photos and the settings
 ''' (XDG_CONFIG_HOME, which Mono's ApplicationData follows), the form shown through its own code,
 ''' and a timer that closes each message box, recording its text and answering Yes or OK.
-''' From_DragDrop first reads the attributes of C:\, so the test runs in its folder, which holds a
-''' directory of that name, the stand-in for the Windows drive.
+''' The folder is a copy of stubs/windows, the folder the program starts in, and is on PATH: its
+''' C:\ stands in for the Windows drive, which From_DragDrop reads first, and Paint and Explorer.
 ''' </summary>
 Friend Class FormDriver
     Implements IDisposable
@@ -15,12 +15,15 @@ Friend Class FormDriver
     Public ReadOnly Messages As New List(Of String)
     Private WithEvents mCloser As New Timer With {.Interval = 50}
     Private Shared mGeocoderPort As Integer = 0
+    Private Shared ReadOnly mPath As String = Environment.GetEnvironmentVariable("PATH")
 
     Public Sub New()
         Folder = Path.Combine(Path.GetTempPath(), "ixlaVelTest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Folder, "config"))
-        Directory.CreateDirectory(Path.Combine(Folder, "C:\"))
+        Dim strStubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs/windows")) & "/."
+        Process.Start(New ProcessStartInfo("cp", "-a """ & strStubs & """ """ & Folder & """") With {.UseShellExecute = False}).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Folder & ":" & mPath)
         Environment.CurrentDirectory = Folder
         mCloser.Start()
     End Sub
@@ -149,6 +152,20 @@ Friend Class FormDriver
     Public Function Pixel(ByVal sngX As Single, ByVal sngY As Single) As Color
         Dim bmp As Bitmap = Form.objPic.Image
         Return bmp.GetPixel(CInt((bmp.Width - 1) * sngX), CInt((bmp.Height - 1) * sngY))
+    End Function
+
+    ''' <summary>How many pixels of a rectangle of the screen show the colour (every second one read).</summary>
+    Public Shared Function CountScreenPixels(ByVal objColor As Color, ByVal objBounds As Rectangle) As Integer
+        Dim intCount As Integer = 0
+        Using bmp As New Bitmap(objBounds.Width, objBounds.Height), g As Graphics = Graphics.FromImage(bmp)
+            g.CopyFromScreen(objBounds.Location, Point.Empty, objBounds.Size)
+            For x As Integer = 0 To bmp.Width - 1 Step 2
+                For y As Integer = 0 To bmp.Height - 1 Step 2
+                    If Near(bmp.GetPixel(x, y), objColor) Then intCount += 4
+                Next
+            Next
+        End Using
+        Return intCount
     End Function
 
     ''' <summary>

@@ -6,13 +6,13 @@ Public Class StartTests
         Using d As New FormDriver
             Dim strPhoto As String = d.Photo("m.png", Color.Magenta, 300, 200)
             Assert.Contains("JPG Viewer ver:", RunProgram(strPhoto, "JPG Viewer ver:"))
-            Assert.True(CountScreenPixels(Color.Magenta) > 20000)
+            Assert.True(FormDriver.CountScreenPixels(Color.Magenta, Screen.PrimaryScreen.Bounds) > 20000)
             StopProgram()
 
             Dim strOther As String = Path.ChangeExtension(strPhoto, ".gif")
             File.Copy(strPhoto, strOther)
             Assert.Contains("""確認""", RunProgram(strOther, """確認"""))
-            Assert.Equal(0, CountScreenPixels(Color.Magenta))
+            Assert.Equal(0, FormDriver.CountScreenPixels(Color.Magenta, Screen.PrimaryScreen.Bounds))
             StopProgram()
         End Using
     End Sub
@@ -38,18 +38,4 @@ Public Class StartTests
         mProcess.WaitForExit()
         Threading.Thread.Sleep(500)
     End Sub
-
-    Private Function CountScreenPixels(ByVal objColor As Color) As Integer
-        Dim intCount As Integer = 0
-        Dim objBounds As Rectangle = Screen.PrimaryScreen.Bounds
-        Using bmp As New Bitmap(objBounds.Width, objBounds.Height), g As Graphics = Graphics.FromImage(bmp)
-            g.CopyFromScreen(0, 0, 0, 0, objBounds.Size)
-            For x As Integer = 0 To bmp.Width - 1 Step 2
-                For y As Integer = 0 To bmp.Height - 1 Step 2
-                    If bmp.GetPixel(x, y).ToArgb = objColor.ToArgb Then intCount += 4
-                Next
-            Next
-        End Using
-        Return intCount
-    End Function
 End Class

@@ -63,7 +63,7 @@ Public Class ViewTests
     End Sub
 
     ' Job 6: 全体表示 fits the photo to the panel; オリジナル shows it at the trackbar's scale,
-    ' scrollable; "!" goes back to 100%.
+    ' scrollable, and on the screen at 100% too; "!" goes back to 100%.
     <Fact>
     Public Sub ViewModesAndZoom()
         Using d As New FormDriver
@@ -73,6 +73,9 @@ Public Class ViewTests
 
             f.rdoOrg.Checked = True
             Assert.Equal(New Size(1600, 1200), f.objPic.Size)
+            FormDriver.Pump(300)
+            Dim objShown As Rectangle = f.objPanel.RectangleToScreen(f.objPanel.ClientRectangle)
+            Assert.True(FormDriver.CountScreenPixels(Color.Red, objShown) > objShown.Width * objShown.Height / 2)
             Assert.True(f.objPanel.AutoScroll)
             f.objTrackBar.Value = 50
             FormDriver.Raise(f.objTrackBar, "OnScroll", EventArgs.Empty)
@@ -141,6 +144,31 @@ Public Class ViewTests
                     Assert.Equal(File.ReadAllBytes(strA), objCopy.ToArray())
                 End Using
             End Using
+        End Using
+    End Sub
+
+    ' Job 22: the ペイント icon hands the shown photo to Paint, the フォルダ icon its folder to
+    ' Explorer, or C:\ with no photo shown (the stand-ins of stubs/windows log what they get).
+    <Fact>
+    Public Sub PaintAndExplorerGetThePhotoAndItsFolder()
+        Using d As New FormDriver
+            Dim objLogged = Function(strLine As String)
+                                Dim strLog As String = Path.Combine(d.Folder, "stand-in.log")
+                                For i As Integer = 1 To 50
+                                    If File.Exists(strLog) AndAlso File.ReadAllLines(strLog).Contains(strLine) Then Return True
+                                    FormDriver.Pump(100)
+                                Next
+                                Return False
+                            End Function
+            Dim f As frmJPGViewer = d.Open()
+            f.cmdExplorer.PerformClick()
+            Assert.True(objLogged("explorer.exe C:\"))
+            Dim strA As String = d.Photo("a.jpg", Color.Red)
+            d.Drop(strA)
+            f.cmdPaint.PerformClick()
+            Assert.True(objLogged("mspaint.exe " & strA))
+            f.cmdExplorer.PerformClick()
+            Assert.True(objLogged("explorer.exe " & d.Folder))
         End Using
     End Sub
 End Class
