@@ -148,7 +148,8 @@ Public Class ViewTests
     End Sub
 
     ' Job 22: the ペイント icon hands the shown photo to Paint, the フォルダ icon its folder to
-    ' Explorer, or C:\ with no photo shown (the stand-ins of stubs/windows log what they get).
+    ' Explorer, or C:\ with no photo shown, and 操作説明 the help URL to the browser, leaving the
+    ' form open (the stand-ins of stubs/windows log what they get).
     <Fact>
     Public Sub PaintAndExplorerGetThePhotoAndItsFolder()
         Using d As New FormDriver
@@ -169,6 +170,9 @@ Public Class ViewTests
             Assert.True(objLogged("mspaint.exe " & strA))
             f.cmdExplorer.PerformClick()
             Assert.True(objLogged("explorer.exe " & d.Folder))
+            f.cmdHelp.PerformClick()
+            Assert.True(objLogged("browser http://help.example/files/JPGVIEWER.pdf"))
+            Assert.True(f.Visible)
         End Using
     End Sub
 End Class
