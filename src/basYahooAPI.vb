@@ -64,8 +64,8 @@ Module basYahooAPI
                 Else
                     sName = basComm.pIn2String(docX("YDF")("Feature")("Property")("Address").InnerText, False, "", False)
                     If sName.Length = 0 Then
-                        ' Leaves the Try before rName is assigned and before the streams are
-                        ' closed, so rName stays empty and failed is returned.
+                        ' Leaves the Try before rName is assigned, so rName stays empty and failed
+                        ' is returned; Finally still closes the response.
                         Exit Try
                     End If
                     ' This removes the country prefix wherever it occurs in the address, not only
@@ -98,6 +98,8 @@ Module basYahooAPI
 
             MsgBox(msg, MsgBoxStyle.Critical, "確認")
             rtn = eRetCode.failed
+        Finally
+            If WebRes IsNot Nothing Then WebRes.Close()
         End Try
         Return rtn
     End Function

@@ -272,12 +272,15 @@ Partial Public Class frmJPGViewer
                     JPGNextPrev(enumNextPrev.eCurr)
                     lstFileJPG.Focus()
                 Else
+                    ' The guard is lifted first: the list's handler ignores calls while it is set.
+                    mbolEvents = False
                     Call LstFileJPG_SelectedIndexChanged(eventSender, eventArgs)
                 End If
             End If
         Else
             If ChkString.Checked Then
             Else
+                mbolEvents = False
                 Call LstFileJPG_SelectedIndexChanged(eventSender, eventArgs)
             End If
         End If
@@ -294,7 +297,7 @@ Partial Public Class frmJPGViewer
     ''' full-size file. Any failure is shown as a message.
     ''' </summary>
     Private Sub cmdClipbordFull_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClipbordFull.Click
-        Dim objImg2 As Bitmap
+        Dim objImg2 As Bitmap = Nothing
         Dim strFileJPG As String
         Dim strErr As String
         Try
@@ -307,6 +310,7 @@ Partial Public Class frmJPGViewer
         Catch ex As Exception
             strErr = "ClipBordへの貼り付けに失敗しました." & vbCrLf & " " & ex.Message & vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strErr, "確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            If objImg2 IsNot Nothing Then objImg2.Dispose()
         End Try
     End Sub
 
@@ -704,7 +708,8 @@ Partial Public Class frmJPGViewer
             Exit Sub
         End If
         Try
-            objBrush = New SolidBrush(lstFileJPG.ForeColor)
+            Dim objForeBrush As New SolidBrush(lstFileJPG.ForeColor)
+            objBrush = objForeBrush
             strText = lstFileJPG.Items(e.Index)
             strExt = pGetFileName2ExtendNameNet(strText).ToLower
             e.DrawBackground()
@@ -726,6 +731,7 @@ Partial Public Class frmJPGViewer
                 e.Font, objBrush, _
                 New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
             e.DrawFocusRectangle()
+            objForeBrush.Dispose()
         Catch ex As Exception
         End Try
     End Sub

@@ -29,11 +29,11 @@ Partial Public Class frmJPGViewer
             txtFileJPG.Focus()
             Exit Sub
         End If
-        ' Values above 99 or below 0 are rejected before resizing.
+        ' Values above 99 or below 1 are rejected before resizing.
         If sngPercent > 99 Then
             MessageBox.Show(Me, strMsgRangeError, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
-        ElseIf sngPercent < 0 Then
+        ElseIf sngPercent < 1 Then
             MessageBox.Show(Me, strMsgRangeError, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -53,7 +53,7 @@ Partial Public Class frmJPGViewer
             txtFileJPG.Focus()
         ElseIf sngPercent > 99 Then
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf sngPercent < 0 Then
+        ElseIf sngPercent < 1 Then
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             '
@@ -201,23 +201,30 @@ Partial Public Class frmJPGViewer
     Private Sub objBrightness_ValueChanged(eventSender As Object, eventArgs As EventArgs) Handles objBrightness.ValueChanged
         If txtFileJPG.Text.Length = 0 Then Exit Sub
         Dim strMsg As String = ""
+        Dim fs1 As System.IO.FileStream = Nothing
         Try
             ' Every change reloads the file from disk, so the brightness is applied to the
             ' unmodified picture and repeated changes do not build on each other.
             Dim b10 As Integer = Brightness10(objBrightness.Value)
+            ' The pictures replaced below are released once their successors are shown.
+            Dim imgTemp As Image = objPicTemp.Image
+            Dim imgPic As Image = objPic.Image
             '
-            Dim fs1 As System.IO.FileStream
             fs1 = New System.IO.FileStream(txtFileJPG.Text, IO.FileMode.Open, IO.FileAccess.Read)
             ' objPicTemp is sized before the image is loaded into it.
             CalcPicWH(objPicTemp, False, mbolJpgTate)
             objPicTemp.Image = Image.FromStream(fs1)
             fs1.Close()
             objPic.Image = pJPGBrightness(objPicTemp.Image, b10)
+            If imgTemp IsNot Nothing Then imgTemp.Dispose()
+            If imgPic IsNot Nothing Then imgPic.Dispose()
         Catch ex As Exception
             strMsg = "objBrightness.でエラーがありました."
             strMsg += ControlChars.CrLf & " " & ex.Message
             strMsg += vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If fs1 IsNot Nothing Then fs1.Close()
         End Try
         '
     End Sub

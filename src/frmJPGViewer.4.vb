@@ -368,6 +368,8 @@ Partial Public Class frmJPGViewer
 
                     Me.txtCharacter.Font = myFont
                 Catch ex As Exception
+                Finally
+                    sw.Close()
                 End Try
             End If
 

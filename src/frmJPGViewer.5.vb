@@ -45,8 +45,9 @@ Partial Public Class frmJPGViewer
         intPicHperW = intPicHperW * sngScale
         intPicPerH = intPicPerH * sngScale
 
+        Dim FS As System.IO.FileStream = Nothing
         Try
-            Dim FS As New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
+            FS = New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
 
             If objPic.Image Is Nothing Then
                 '***** 未使用 *****
@@ -71,6 +72,8 @@ Partial Public Class frmJPGViewer
             MessageBox.Show(Me, strMessage, "確認", _
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Exclamation)
+        Finally
+            If FS IsNot Nothing Then FS.Close()
         End Try
         objPanel.Refresh()
     End Sub
@@ -88,6 +91,7 @@ Partial Public Class frmJPGViewer
         Dim intTop As Integer = lblBox.Top * sngScaleH
         Dim intTop2 As Integer = lblBox.Height * sngScaleH + intTop
         Dim Col As Color = Me.lblColorBox.BackColor
+        Dim strMessage As String = ""                               'MessageBox表示文字列
 
         Try
             If intThick = 0 Then intThick = 5
@@ -128,6 +132,8 @@ Partial Public Class frmJPGViewer
             g.DrawLine(pen, P1, P2)
 
             g.Dispose()
+            pen.Dispose()
+            bmp.Dispose()
 
 
             ' Changing the image in place does not repaint the picture box, so it is refreshed
@@ -136,7 +142,12 @@ Partial Public Class frmJPGViewer
             lblBox.Visible = False
 
         Catch ex As Exception
-
+            strMessage = "DrawBoxLine.でエラーがありました."
+            strMessage = strMessage & vbNewLine & ex.Message
+            strMessage = strMessage & vbNewLine & "のエラーがありました."
+            MessageBox.Show(Me, strMessage, "確認", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -165,6 +176,8 @@ Partial Public Class frmJPGViewer
             Dim sb As New SolidBrush(Me.lblColorSpace.BackColor)
             g.FillRectangle(sb, intX, intY, intW, intH)
             g.Dispose()
+            sb.Dispose()
+            bmp.Dispose()
 
 
             Me.objPic.Refresh()
@@ -222,6 +235,9 @@ Partial Public Class frmJPGViewer
 
         ' Empty text exits before anything is drawn on the photo.
         If strChar.Length = 0 Then
+            gChk.Dispose()
+            fontChk.Dispose()
+            bmpChk.Dispose()
             Exit Sub
         End If
         ' This ratio only goes to the debug log. A zero width gives Infinity, and both sides zero
@@ -293,6 +309,7 @@ Partial Public Class frmJPGViewer
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Exclamation)
             Finally
+                If bmp IsNot Nothing Then bmp.Dispose()
                 myBrush.Dispose()
                 font.Dispose()
                 colMemories = Nothing
@@ -306,6 +323,9 @@ Partial Public Class frmJPGViewer
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Exclamation)
         End Try
+        gChk.Dispose()
+        fontChk.Dispose()
+        bmpChk.Dispose()
 
     End Sub
 
@@ -316,6 +336,7 @@ Partial Public Class frmJPGViewer
     ''' <param name="strFile">[in] ファイルの絶対パス</param>
     Private Sub JPGView(ByVal strFile As String, Optional ByVal bolPutMessage As Boolean = True)
         Dim img As Bitmap = Nothing
+        Dim fs5 As System.IO.FileStream = Nothing
         Dim strMessage As String = ""                    'MessageBox表示文字列
 
         Dim infJPG As New basJPGInfo.pinfJPG             'JPGの情報
@@ -478,7 +499,10 @@ Partial Public Class frmJPGViewer
                         Call jpgDrawPhotoZoom(strFile)
                     Else
                         Me.objBrightness.Value = 0
-                        Dim fs5 = New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
+                        fs5 = New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
+                        ' The previous picture is released before the new one replaces it.
+                        If Me.objPic.Image IsNot Nothing Then Me.objPic.Image.Dispose()
+                        Me.objPic.Image = Nothing
                         If Me.ChkString.Checked Then
                             Call CalcPicWH(Me.objPic, True, False)
                             Me.objPic.Image = System.Drawing.Bitmap.FromStream(fs5)      'jpgをPictureBoxに表示
@@ -516,6 +540,8 @@ Partial Public Class frmJPGViewer
                 MessageBox.Show(Me, strMessage, "確認", _
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Exclamation)
+            Finally
+                If fs5 IsNot Nothing Then fs5.Close()
             End Try
             If bolPutMessage Then
                 Call basCommForm.pShowMessageLabel(Me, lblMessage, False, "読込中です...", 3)

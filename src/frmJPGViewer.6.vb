@@ -71,7 +71,7 @@ Partial Public Class frmJPGViewer
         Dim strGmap As String = ""
         strGmap = "http://maps.google.co.jp/maps?&" & _
             "hl=ja&geocode=&q=%E6%96%B0%E5%AE%BF&ie=UTF8&ll=" & _
-            lat.ToString & "," & lng.ToString & "&spn=0.1,0.1&z=18"
+            lat.ToString & "," & lng.ToString & "&spn=0.1,0.1&z=" & intZoom
         Return strGmap
     End Function
 

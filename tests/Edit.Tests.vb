@@ -1,7 +1,8 @@
 <Collection("form")>
 Public Class EditTests
-    ' Job 13: 25/50/75% and a typed % write a scaled JPEG copy of the shown photo; over 99% is
-    ' refused; 一括リサイズ保存 scales each file of the folder's extension and skips earlier outputs.
+    ' Job 13: 25/50/75% and a typed % write a scaled JPEG copy of the shown photo; over 99% and 0%
+    ' are refused by either button; 一括リサイズ保存 scales each file of the folder's extension and
+    ' skips earlier outputs.
     <Fact>
     Public Sub ResizeWritesScaledCopies()
         Using d As New FormDriver
@@ -21,10 +22,16 @@ Public Class EditTests
                     Assert.Equal(Imaging.ImageFormat.Jpeg, img.RawFormat)
                 End Using
             Next
-            f.txtPercent.Text = "120"
-            f.cmdResizeSave.PerformClick()
-            Assert.Equal("%は、1～99の範囲です.", d.LastMessage())
+            For Each strPercent As String In {"120", "0"}
+                f.txtPercent.Text = strPercent
+                f.cmdResizeSave.PerformClick()
+                Assert.Equal("%は、1～99の範囲です.", d.LastMessage())
+            Next
             Assert.False(File.Exists(strA & "_Resize120.jpg"))
+            Assert.False(File.Exists(strA & "_Resize00.jpg"))
+            f.cmdResizeSaveAll.PerformClick()
+            Assert.Equal("%は、1～99の範囲です.", d.LastMessage())
+            Assert.False(File.Exists(strB & "_Resize00.jpg"))
 
             f.txtPercent.Text = "50"
             f.cmdResizeSaveAll.PerformClick()
