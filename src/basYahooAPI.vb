@@ -20,7 +20,6 @@ Module basYahooAPI
     ''' </summary>
     Public Function pYahooIdoKeido2AddressName(ByVal dblIdo As Double, ByVal dblKeido As Double, ByRef rName As String, ByRef rPrif As String) As basComm.eRetCode
         Dim rtn As basComm.eRetCode = eRetCode.failed
-        Dim blnInCatch As Boolean = False
         Dim sWebRq As System.Net.HttpWebRequest = Nothing
         Dim WebRes As System.Net.WebResponse = Nothing
         Dim Stm As System.IO.Stream = Nothing

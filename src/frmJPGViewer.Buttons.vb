@@ -284,7 +284,7 @@ Partial Public Class frmJPGViewer
                 Call LstFileJPG_SelectedIndexChanged(eventSender, eventArgs)
             End If
         End If
-        pControlRedrawOn((objPanel))
+        pControlRedrawOn(objPanel)
         mbolEvents = False
     End Sub
 

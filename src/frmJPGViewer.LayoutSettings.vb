@@ -9,10 +9,8 @@ Partial Public Class frmJPGViewer
     Private Sub FormResize()
         Dim objWH As basCommForm.pinfWH = basCommForm.pGetFormClientSize(Me)            'フォームのClientサイズ取得
         Dim objWHScroll As basCommForm.pinfWH = basCommForm.pGetScrollBarWH()           'スクロールバー幅取得
-        Dim bolFullSCR As Boolean = rdoFullScreen.Checked
         Dim intOffsetW As Integer = 0
         Dim intOffsetH As Integer = 0
-        Dim sgnSB As Single = objTrackBar.Value / 100
         ' Every gap is a multiple of the panel's left margin. With Left = 8 they are 16, 16, 24
         ' and 32 pixels.
         Dim shtIntervalSpace As Integer = objPanel.Left * 2
@@ -151,8 +149,6 @@ Partial Public Class frmJPGViewer
     Private Sub FormResizeCalc(ByVal sgnZoom As Single)
         Dim intW As Integer = Me.Width * sgnZoom
         Dim intH As Integer = Me.Height * sgnZoom
-        Dim sgnW As Single = sgnZoom
-        Dim sgnH As Single = sgnZoom
         Dim bol As Boolean = False
         Dim bolFullSizeSame As Boolean = False
         Dim objwh As basCommForm.pinfWH
@@ -183,11 +179,9 @@ Partial Public Class frmJPGViewer
             ' rejected whole and the form keeps its size. For example, width 800 × 1.5 = 1200 on a
             ' 1024-wide screen leaves the width unchanged.
             If intW > objwh.w Then
-                sgnW = objwh.w / Me.Width
                 bol = True
             End If
             If intH > objwh.h Then
-                sgnH = objwh.h / Me.Height
                 bol = True
             End If
             If intH < mMIN_HEIGHT Then bol = True
@@ -215,8 +209,7 @@ Partial Public Class frmJPGViewer
     Private Sub GetSaveFormSetting(ByVal bolGet As basComm.eGetSave)
         Dim strAppliPath As String = basFile.pGetPath2NasubyAppSettingExeRoute()
         Dim strFileName, thisLine As String
-        Dim intp, count As Integer
-        Dim dblNum, dblMaxSeq As Double
+        Dim intp As Integer
         Dim strItem As String
         Dim strItemExt As String = ""
         Dim dblValue As Double = 0
@@ -435,7 +428,6 @@ Partial Public Class frmJPGViewer
         Dim strAppliPath As String = basFile.pGetPath2NasubyAppSettingExeRoute()
         Dim strFileName, thisLine As String
         Dim intCount As Integer
-        Dim dblMaxSeq As Double
         Dim strMsg As String = ""
 
         strFileName = basFile.pAdd_PathFile(strAppliPath, Me.Name & "_folder.lst")
@@ -504,7 +496,6 @@ Partial Public Class frmJPGViewer
         Dim strAppliPath As String = basFile.pGetPath2NasubyAppSettingExeRoute()
         Dim strFileName, thisLine As String
         Dim intCount As Integer
-        Dim dblMaxSeq As Double
         Dim strMsg As String = ""
 
         strFileName = basFile.pAdd_PathFile(strAppliPath, Me.Name & "_Chara.lst")
@@ -613,7 +604,6 @@ Partial Public Class frmJPGViewer
         Dim strPathFile As String = ""
         Dim intSeq As Integer = 0
         Dim strMsg As String = ""
-        Dim arrf() As String
         Try
             mbolEvents = True
             ' Full-screen size mode is set once, before any file is loaded.

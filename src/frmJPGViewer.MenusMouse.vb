@@ -388,7 +388,6 @@ Partial Public Class frmJPGViewer
             Exit Sub
         End If
         '
-        Dim wPic As System.Windows.Forms.PictureBox = eventSender
         Dim strMsgPos As String = ""
         Dim numFileWid As Integer = pIn2Number(txtJPGWidth.Text)
         Dim numFileHei As Integer = pIn2Number(txtJPGHeight.Text)

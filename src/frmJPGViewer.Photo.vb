@@ -1,5 +1,4 @@
 Imports System.IO
-Imports ixlaVel.basPugLog
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 
@@ -11,24 +10,12 @@ Partial Public Class frmJPGViewer
         '   引数：strFile   I   ：選択されたファイル
         '-----------------------------------------------------------------------------------------------
         '***** 宣言(変数) *****
-        Dim sngScale As Single = basComm.pIn2Number(Me.objTrackBar.Value) / 100
+        Dim sngScale As Single = Me.objTrackBar.Value / 100
         ' A trackbar at 0 would size the picture box to nothing, so zero falls back to 100%.
         If sngScale = 0 Then sngScale = 1
         Dim strMessage As String = ""                               'MessageBox表示文字列
-        Dim bolETC As Boolean = False                               '画像の取得ETC
-        Dim imgOrg As Image = Nothing                               '画像フォーマット
-        Dim bolMirror As Boolean = False                            '画像反転有無
         Dim intPicHperW As Integer = basComm.pIn2Number(Me.txtJPGHeight.Text)         '画像縦横の広い方 height
         Dim intPicPerH As Integer = basComm.pIn2Number(Me.txtJPGWidth.Text)         '画像縦横の広い方 height
-        Dim bolSWAP As Boolean = False                              '画像Swap
-        Dim strBrightness As String = ""                            '画像明度
-        Dim sngBaseScale As Single = 1.0
-        Dim sngScaleLimit As Single = 1.0
-        Dim sngRate As Single = 1.0
-        Dim strHperW As String = ""
-        Dim colBack() As Color
-        Dim colBackColor As Color = Color.Yellow
-        Dim bolOutputNotZoomPic As Boolean = False
 
         ' The AutoScrollPosition getter returns negative offsets, but the setter expects positive
         ' ones, hence Math.Abs. The two lines after it then force both scrollbars back to the
@@ -106,29 +93,29 @@ Partial Public Class frmJPGViewer
             ''横線
             P1.X = intLeft
             P1.Y = intTop
-            P2.X = (intLeft2)
-            P2.Y = (intTop)
+            P2.X = intLeft2
+            P2.Y = intTop
             g.DrawLine(pen, P1, P2)
 
             ''横
             P1.X = intLeft
             P1.Y = intTop2
             P2.X = intLeft2
-            P2.Y = (intTop2)
+            P2.Y = intTop2
             g.DrawLine(pen, P1, P2)
 
             ''縦
             P1.X = intLeft
             P1.Y = intTop
             P2.X = intLeft
-            P2.Y = (intTop2)
+            P2.Y = intTop2
             g.DrawLine(pen, P1, P2)
 
             ' Right edge.
             P1.X = intLeft2
             P1.Y = intTop
-            P2.X = (intLeft2)
-            P2.Y = (intTop2)
+            P2.X = intLeft2
+            P2.Y = intTop2
             g.DrawLine(pen, P1, P2)
 
             g.Dispose()
@@ -219,7 +206,6 @@ Partial Public Class frmJPGViewer
         Dim sngScaleH As Single = basComm.pIn2Number(Me.txtScaleH.Text)
         Dim sngScaleW As Single = basComm.pIn2Number(Me.txtScaleW.Text)
         Dim sngHperW As Single = 0
-        Dim sngScaleONE As Single = intPH / 2200
         Dim strMemo As String = ""
 
         ' This scratch bitmap only measures the sample glyph for the debug log; it never touches
@@ -277,7 +263,7 @@ Partial Public Class frmJPGViewer
             ' one. For example, size 10 at scale 2.5 gives Ceiling(25) - 1 = 24, and at scale 2.34
             ' gives 23. A result of 0 or less makes the Font constructor throw, and the outer
             ' handler reports it.
-            fontSizeORG = Math.Ceiling((fontSize * sngScaleH)) - 1
+            fontSizeORG = Math.Ceiling(fontSize * sngScaleH) - 1
 
             Dim bmp As Graphics = Nothing
             Dim font As New Font(strFontName, fontSizeORG)
@@ -335,7 +321,6 @@ Partial Public Class frmJPGViewer
     ''' </summary>
     ''' <param name="strFile">[in] ファイルの絶対パス</param>
     Private Sub JPGView(ByVal strFile As String, Optional ByVal bolPutMessage As Boolean = True)
-        Dim img As Bitmap = Nothing
         Dim fs5 As System.IO.FileStream = Nothing
         Dim strMessage As String = ""                    'MessageBox表示文字列
 
@@ -344,7 +329,6 @@ Partial Public Class frmJPGViewer
         Dim strZumen As String = ""
         Dim strIdoMap As String = ""
         Dim strZumenMap As String = ""
-        Dim strName As String = basFile.pGetFileName2ExtendNameNet(strFile).ToLower
         Dim strHTML As String = ""
         Dim strZumenURL As String = ""
         Dim strAddress As String = ""
@@ -507,13 +491,11 @@ Partial Public Class frmJPGViewer
                             Call CalcPicWH(Me.objPic, True, False)
                             Me.objPic.Image = System.Drawing.Bitmap.FromStream(fs5)      'jpgをPictureBoxに表示
                         Else
-                            Dim sngRate As Single = 1.0
                             Dim imgJPG As System.Drawing.Image = System.Drawing.Image.FromStream(fs5)
                             If infJPG.bolTate Then
                                 ' Portrait photos are turned 90 degrees clockwise before they are
                                 ' scaled into the box.
                                 imgJPG.RotateFlip(RotateFlipType.Rotate90FlipNone)
-                                sngRate = objPic.Height / objPic.Width
                             Else
                             End If
 
@@ -554,7 +536,6 @@ Partial Public Class frmJPGViewer
         Dim strMessage As String = ""                         'MessageBox表示文字列
         Dim strPath As String = basFile.pGetFilePathName2PathNameNet(Me.txtFileJPG.Text)
         Dim strExtend As String = basFile.pGetFileName2ExtendNameNet(Me.txtFileJPG.Text).ToLower
-        Dim lngFileSize As Long = 0
         Dim intIdx As Integer = -1
         Dim strMemo As String = basComm.pIn2String(Me.lstFileJPG.Text, False, "", False)
         Try
@@ -739,8 +720,6 @@ Partial Public Class frmJPGViewer
     End Function
 
     Private Sub SaveJPGChange(ByVal strFileAdd As String, Optional ByVal bolPutMsg As Boolean = True)
-        Dim strPathFileORG As String = Me.txtFileJPG.Text            '[in] イメージファイル名
-
         Dim strName As String = basFile.pGetFileName2NoExtendNet(Me.txtFileJPG.Text)   'ファイル名(拡張子なし) 
         Dim strPath As String = basFile.pGetFilePathName2PathNameNet(Me.txtFileJPG.Text)
         Dim strExt As String = basFile.pGetFileName2ExtendNameNet(Me.txtFileJPG.Text)
