@@ -1,6 +1,5 @@
 Module basYahooAPI
     '2015/4/22 作成
-    Public Const pMSG_ERROR_GOOGLE_API As String = "Get Error:Dairy Request Over"
     Structure pInfYahooSerch
         Dim strAddress As String
         Dim dblIdo As Double
@@ -51,7 +50,7 @@ Module basYahooAPI
             ' Any reply containing "error", in any case, is reported as the daily-limit message,
             ' whatever the actual cause was.
             If strRes.ToLower.IndexOf("error") > -1 Then
-                sName = basYahooAPI.pMSG_ERROR_GOOGLE_API
+                sName = mMSG_ERROR_REQUEST_OVER
             Else
                 docX = New Xml.XmlDocument
                 docX.LoadXml(strRes)
@@ -59,7 +58,7 @@ Module basYahooAPI
                 ' access throws, which ends in the catch dialog.
                 sName = docX("YDF")("ResultInfo")("Count").InnerText
                 If basComm.pIn2Number(sName) = 0 Then
-                    sName = pMSG_ERROR_GOOGLE_API
+                    sName = mMSG_ERROR_REQUEST_OVER
                 Else
                     sName = basComm.pIn2String(docX("YDF")("Feature")("Property")("Address").InnerText, False, "", False)
                     If sName.Length = 0 Then

@@ -124,23 +124,23 @@ Partial Public Class frmJPGViewer
             SetComboBox()
             GetSaveFormSetting(eGetSave.eGet)
             '----@@@ｼｮｯﾄｶｯﾄ 2022/3/5 
-            Dim btemp() As String
+            Dim strArgs() As String
 
             Dim strFileJPG As String
             Dim strRet As String = ""
             Dim strExt As String = ""
 
-            btemp = Environment.GetCommandLineArgs()
+            strArgs = Environment.GetCommandLineArgs()
             ' Index 0 of GetCommandLineArgs is the program path, so a length of 2 means exactly
             ' one argument, the file to open. With more or fewer arguments nothing is loaded.
-            If btemp.Length = 2 Then
+            If strArgs.Length = 2 Then
 
-                strFileJPG = btemp(1)
+                strFileJPG = strArgs(1)
 
                 strExt = pGetFileName2ExtendNameNet(strFileJPG)
                 Select Case strExt.ToLower
                     Case "jpg", "png", "bmp"
-                        txtFileJPG.Text = btemp(1)
+                        txtFileJPG.Text = strArgs(1)
                         If Not lstFileJPG.Visible Then
                             'ファイルリスト表示されていない時
                             JPGView(txtFileJPG.Text, True)
@@ -240,7 +240,7 @@ Partial Public Class frmJPGViewer
         FormResizeCalc(1.2)
     End Sub
 
-    Private Sub cmd20_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMax.Click
+    Private Sub cmdMax_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMax.Click
         FormResizeCalc(-99)
     End Sub
 
@@ -319,15 +319,15 @@ Partial Public Class frmJPGViewer
         Dim strZipFile As String
         Dim strArg As String
         Dim strRet As String = ""
-        Dim str1 As String = ""
+        Dim strFolder As String = ""
         Try
             strFileJPG = txtFileJPG.Text
             If strFileJPG.Length <> 0 Then
-                str1 = pGetFilePathName2PathNameNet(strFileJPG)
+                strFolder = pGetFilePathName2PathNameNet(strFileJPG)
                 strFileJPG = pGetFileName2NoExtendNet(strFileJPG)
                 ' The zip goes in the image's own folder and takes the image's name. For example,
                 ' C:\p\a.jpg becomes C:\p\a.zip.
-                strZipFile = pAdd_PathFileNet(str1, strFileJPG) & ".zip"
+                strZipFile = pAdd_PathFileNet(strFolder, strFileJPG) & ".zip"
                 strArg = "-j -g -q " & """" & strZipFile & """" & " " & """" & txtFileJPG.Text & """"
                 pShowMessageLabel(Me, lblMessage, True, "ZIPファイル作成中です...", 3)
                 pEnabledCommandBoutton(Me, False, False, True)
@@ -502,23 +502,23 @@ Partial Public Class frmJPGViewer
     End Sub
 
     Private Sub CmdUp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdUp.Click
-        Dim dblScale As Single
-        dblScale = pIn2Number(txtScale.Text)
+        Dim sngScale As Single
+        sngScale = pIn2Number(txtScale.Text)
         ' A zero or unreadable scale is left unchanged. Each click adds 0.5, for example 1.25
         ' becomes "1.750".
-        If dblScale = 0 Then Exit Sub
-        txtScale.Text = (dblScale + 0.5).ToString("0.000")
+        If sngScale = 0 Then Exit Sub
+        txtScale.Text = (sngScale + 0.5).ToString("0.000")
     End Sub
 
     Private Sub cmdDown_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDown.Click
-        Dim dblScale As Single
-        dblScale = pIn2Number(txtScale.Text)
-        If dblScale = 0 Then Exit Sub
+        Dim sngScale As Single
+        sngScale = pIn2Number(txtScale.Text)
+        If sngScale = 0 Then Exit Sub
         ' The scale never drops below 0.5. For example, 0.3 minus 0.5 gives 0.5.
-        If dblScale - 0.5 < 0.5 Then
+        If sngScale - 0.5 < 0.5 Then
             txtScale.Text = 0.5
         Else
-            txtScale.Text = (dblScale - 0.5).ToString("0.000")
+            txtScale.Text = (sngScale - 0.5).ToString("0.000")
         End If
 
     End Sub

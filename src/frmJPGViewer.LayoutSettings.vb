@@ -13,10 +13,10 @@ Partial Public Class frmJPGViewer
         Dim intOffsetH As Integer = 0
         ' Every gap is a multiple of the panel's left margin. With Left = 8 they are 16, 16, 24
         ' and 32 pixels.
-        Dim shtIntervalSpace As Integer = objPanel.Left * 2
-        Dim shtIntervalSpace2 As Integer = objPanel.Left * 2
-        Dim shtIntervalSpace3 As Integer = objPanel.Left * 3
-        Dim shtIntervalSpace4 As Integer = objPanel.Left * 4
+        Dim intIntervalSpace As Integer = objPanel.Left * 2
+        Dim intIntervalSpace2 As Integer = objPanel.Left * 2
+        Dim intIntervalSpace3 As Integer = objPanel.Left * 3
+        Dim intIntervalSpace4 As Integer = objPanel.Left * 4
         Dim bolMinChk As Boolean = False
 
         ' The minimum size is enforced only when the window is not minimized.
@@ -50,15 +50,15 @@ Partial Public Class frmJPGViewer
         objPic.Left = 0
         objPic.Top = 0
 
-        txtFileJPG.Width = objWH.w - shtIntervalSpace4 - cmdExplorer.Width
+        txtFileJPG.Width = objWH.w - intIntervalSpace4 - cmdExplorer.Width
 
         If lstFileJPG.Visible = False Then
-            objPanel.Width = objWH.w - shtIntervalSpace3
+            objPanel.Width = objWH.w - intIntervalSpace3
             lstFileJPG.Left = objPanel.Left + objPanel.Width - lstFileJPG.Width
         Else
             ' With the list shown, the panel gives up the list's width. Client width 1000, Left 8
             ' and list 200 give a panel of 776 and put the list at 792.
-            objPanel.Width = objWH.w - shtIntervalSpace3 - lstFileJPG.Width
+            objPanel.Width = objWH.w - intIntervalSpace3 - lstFileJPG.Width
             lstFileJPG.Left = objWH.w - lstFileJPG.Width - objPanel.Left * 1
         End If
 
@@ -70,16 +70,16 @@ Partial Public Class frmJPGViewer
             objPanel.Top = objPanEditString.Top
         End If
 
-        objPanel.Height = objWH.h - objPanel.Top - shtIntervalSpace2 - objStatus.Height
-        lstFileJPG.Height = objWH.h - lstFileJPG.Top - shtIntervalSpace2 - objStatus.Height
+        objPanel.Height = objWH.h - objPanel.Top - intIntervalSpace2 - objStatus.Height
+        lstFileJPG.Height = objWH.h - lstFileJPG.Top - intIntervalSpace2 - objStatus.Height
 
         ' An Integer times 0.1 gives a Double, which is rounded on assignment: gap 16 → 1.6 → 2
         ' pixels.
-        objPicRefrashFileList.Left = lstFileJPG.Left + lstFileJPG.Width - objPicRefrashFileList.Width - shtIntervalSpace * 0.1
-        objPicRefrashFileList.Top = lstFileJPG.Top + shtIntervalSpace * 0.1
+        objPicRefrashFileList.Left = lstFileJPG.Left + lstFileJPG.Width - objPicRefrashFileList.Width - intIntervalSpace * 0.1
+        objPicRefrashFileList.Top = lstFileJPG.Top + intIntervalSpace * 0.1
 
-        objPicRefrashJPG.Top = objPanel.Top + shtIntervalSpace * 0.1
-        objPicRefrashJPG.Left = objPanel.Left + objPanel.Width - objPicRefrashJPG.Width - shtIntervalSpace * 0.1
+        objPicRefrashJPG.Top = objPanel.Top + intIntervalSpace * 0.1
+        objPicRefrashJPG.Left = objPanel.Left + objPanel.Width - objPicRefrashJPG.Width - intIntervalSpace * 0.1
 
         ' This call must follow the panel width and height settings above, because the picture is
         ' fitted to the panel.
@@ -95,15 +95,15 @@ Partial Public Class frmJPGViewer
 
         ' These buttons are placed right to left, and each Left uses the one set just before it,
         ' so keep this order.
-        cmdClose.Left = cmdExplorer.Left - cmdClose.Width - shtIntervalSpace2
-        cmdPutSize.Left = cmdClose.Left - shtIntervalSpace2 - cmdJPGList.Width
+        cmdClose.Left = cmdExplorer.Left - cmdClose.Width - intIntervalSpace2
+        cmdPutSize.Left = cmdClose.Left - intIntervalSpace2 - cmdJPGList.Width
 
-        cmdNext1.Left = cmdJPGList.Left - shtIntervalSpace2 - cmdNext1.Width
+        cmdNext1.Left = cmdJPGList.Left - intIntervalSpace2 - cmdNext1.Width
         cmdPrev1.Left = cmdClose.Left
         lblNum.Left = cmdPutSize.Left
 
-        PanChangeFileName.Left = lstFileJPG.Left - PanChangeFileName.Width - shtIntervalSpace
-        PanBookMark.Left = lstFileJPG.Left - PanChangeFileName.Width - shtIntervalSpace
+        PanChangeFileName.Left = lstFileJPG.Left - PanChangeFileName.Width - intIntervalSpace
+        PanBookMark.Left = lstFileJPG.Left - PanChangeFileName.Width - intIntervalSpace
 
         ' This centers on the panel's height alone, without adding the panel's Top.
         PanChangeFileName.Top = objPanel.Height / 2 - PanChangeFileName.Height / 2
@@ -123,21 +123,21 @@ Partial Public Class frmJPGViewer
         End If
 
         lblInfo.Left = objPanel.Width - lblInfo.Width - intOffsetW
-        lblInfo.Top = objPanel.Top + objPanel.Height - lblInfo.Height - intOffsetH - shtIntervalSpace * 0.4
+        lblInfo.Top = objPanel.Top + objPanel.Height - lblInfo.Height - intOffsetH - intIntervalSpace * 0.4
 
         cmdGoogleMap.Left = lblInfo.Left
-        cmdGoogleMap.Top = lblInfo.Top - cmdGoogleMap.Height - shtIntervalSpace * 0.5
+        cmdGoogleMap.Top = lblInfo.Top - cmdGoogleMap.Height - intIntervalSpace * 0.5
 
-        cmdPrev2.Left = objPanel.Left + shtIntervalSpace * 0.5
+        cmdPrev2.Left = objPanel.Left + intIntervalSpace * 0.5
         cmdPrev2.Top = objPanel.Top + objPanel.Height / 2 - cmdPrev2.Height / 2
 
-        cmdPrev3.Left = objPanel.Left + objPanel.Width - cmdNext2.Width - shtIntervalSpace * 0.5
+        cmdPrev3.Left = objPanel.Left + objPanel.Width - cmdNext2.Width - intIntervalSpace * 0.5
         cmdPrev3.Top = cmdPrev2.Top
 
         cmdNext2.Left = cmdPrev2.Left
         cmdNext3.Left = cmdPrev3.Left
 
-        cmdNext2.Top = cmdPrev2.Top + cmdPrev2.Height + shtIntervalSpace * 0.5
+        cmdNext2.Top = cmdPrev2.Top + cmdPrev2.Height + intIntervalSpace * 0.5
         cmdNext3.Top = cmdNext2.Top
 
     End Sub
@@ -149,7 +149,7 @@ Partial Public Class frmJPGViewer
     Private Sub FormResizeCalc(ByVal sgnZoom As Single)
         Dim intW As Integer = Me.Width * sgnZoom
         Dim intH As Integer = Me.Height * sgnZoom
-        Dim bol As Boolean = False
+        Dim bolReject As Boolean = False
         Dim bolFullSizeSame As Boolean = False
         Dim objwh As basCommForm.pinfWH
 
@@ -179,17 +179,17 @@ Partial Public Class frmJPGViewer
             ' rejected whole and the form keeps its size. For example, width 800 × 1.5 = 1200 on a
             ' 1024-wide screen leaves the width unchanged.
             If intW > objwh.w Then
-                bol = True
+                bolReject = True
             End If
             If intH > objwh.h Then
-                bol = True
+                bolReject = True
             End If
-            If intH < mMIN_HEIGHT Then bol = True
-            If intW < mMIN_WIDTH Then bol = True
+            If intH < mMIN_HEIGHT Then bolReject = True
+            If intW < mMIN_WIDTH Then bolReject = True
 
             If bolFullSizeSame = True Then
             Else
-                If bol = False Then
+                If bolReject = False Then
                     Me.Width = intW
                     Me.Height = intH
                 Else
@@ -242,7 +242,7 @@ Partial Public Class frmJPGViewer
             If System.IO.File.Exists(strFileName) = False Then
             Else
                 'ファイルを開く
-                Dim sw As New System.IO.StreamReader(strFileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
+                Dim sr As New System.IO.StreamReader(strFileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
                 ' Any exception in the loop, such as a bad color string or a track bar value out
                 ' of range, skips every remaining line and the font step below. Controls already
                 ' set keep their values.
@@ -250,7 +250,7 @@ Partial Public Class frmJPGViewer
                     '読み込みできる文字がなくなるまで繰り返す
                     Do
                         'ファイルを1行ずつ読み込む
-                        thisLine = sw.ReadLine()
+                        thisLine = sr.ReadLine()
                         ' At end of file ReadLine returns Nothing, which VB compares equal to "".
                         ' Continue Do then jumps to the Loop While test, which ends the loop, so
                         ' this line also handles end of file.
@@ -353,7 +353,7 @@ Partial Public Class frmJPGViewer
 
                     Loop While thisLine IsNot Nothing
 
-                    sw.Close()
+                    sr.Close()
 
                     ' The font size stays that of txtCharacter. FONT_SIZE only fills cmbFontSize.
                     Dim myFont As New Font(cmbFontName.Text, txtCharacter.Font.Size)
@@ -362,7 +362,7 @@ Partial Public Class frmJPGViewer
                     Me.txtCharacter.Font = myFont
                 Catch ex As Exception
                 Finally
-                    sw.Close()
+                    sr.Close()
                 End Try
             End If
 
@@ -440,17 +440,17 @@ Partial Public Class frmJPGViewer
             If System.IO.File.Exists(strFileName) = False Then
             Else
                 'ファイルを開く
-                Dim sw As New System.IO.StreamReader(strFileName)
+                Dim sr As New System.IO.StreamReader(strFileName)
                 Try
                     '読み込みできる文字がなくなるまで繰り返す
                     Do
                         'ファイルを1行ずつ読み込む
-                        thisLine = sw.ReadLine()
+                        thisLine = sr.ReadLine()
                         If thisLine = "" Then Continue Do
                         Call basCommForm.pAddListBoxItem(thisLine, LstBookMark, True, False, False, False, False, False, True)
                     Loop While thisLine IsNot Nothing
 
-                    sw.Close()
+                    sr.Close()
 
                 Catch ex As Exception
                     strMsg = "GetSaveBookMark、読み込みでエラーがありました."
@@ -506,12 +506,12 @@ Partial Public Class frmJPGViewer
             If System.IO.File.Exists(strFileName) = False Then
             Else
                 'ファイルを開く
-                Dim sw As New System.IO.StreamReader(strFileName)
+                Dim sr As New System.IO.StreamReader(strFileName)
                 Try
                     '読み込みできる文字がなくなるまで繰り返す
                     Do
                         'ファイルを1行ずつ読み込む
-                        thisLine = sw.ReadLine()
+                        thisLine = sr.ReadLine()
                         If thisLine = "" Then Continue Do
                         ' Each entry is kept on one line by turning CRLF into a tab. "AB" CRLF
                         ' "CD" is saved as "AB<tab>CD" and restored on load, so a tab typed into
@@ -519,7 +519,7 @@ Partial Public Class frmJPGViewer
                         Call basCommForm.pAddListBoxItem(thisLine.Replace(vbTab, vbCrLf), lstCharactoer, True, False, False, False, False, False, True)
                     Loop While thisLine IsNot Nothing
 
-                    sw.Close()
+                    sr.Close()
 
                 Catch ex As Exception
                     strMsg = "GetSaveCharactoer、読み込みでエラーがありました."

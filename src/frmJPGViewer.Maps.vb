@@ -45,21 +45,21 @@ Partial Public Class frmJPGViewer
     End Function
 
 
-    Private Sub PugLog(ByVal strLog As String)
+    Private Sub DebugLog(ByVal strLog As String)
         Const cstrFileName As String = "log_"
         Dim strFileExtention As String = ".txt"
         Dim strFilePath As String = ""
-        Dim strPug As String = ""
+        Dim strLogFile As String = ""
         ' Gives one file per local day, named log_yyyyMMdd.txt.
-        strPug = cstrFileName & Now.ToString("yyyyMMdd") & strFileExtention
+        strLogFile = cstrFileName & Now.ToString("yyyyMMdd") & strFileExtention
         strFilePath = pAdd_PathFileNet(pGetAppPath, "log")
         Try
             ' The log folder is created first because StreamWriter does not create missing
             ' folders.
             pCreateFolder(strFilePath)
-            strPug = pAdd_PathFileNet(strFilePath, strPug)
+            strLogFile = pAdd_PathFileNet(strFilePath, strLogFile)
             ' True opens the file for appending, so each call adds one line to that day's file.
-            Dim SW As System.IO.StreamWriter = New System.IO.StreamWriter(strPug, True, System.Text.Encoding.GetEncoding("Shift-JIS"))
+            Dim SW As System.IO.StreamWriter = New System.IO.StreamWriter(strLogFile, True, System.Text.Encoding.GetEncoding("Shift-JIS"))
             SW.WriteLine(strLog)
             SW.Close()
         Catch ex As Exception

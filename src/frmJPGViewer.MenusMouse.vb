@@ -21,7 +21,7 @@ Partial Public Class frmJPGViewer
         '
     End Sub
     Private Sub cmdResizeSave_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdResizeSave.Click
-        Dim sngPercent As Integer = pIn2Numeric(txtPercent.Text)
+        Dim intPercent As Integer = pIn2Numeric(txtPercent.Text)
         Dim strMsgRangeError As String = "%は、1～99の範囲です."
         '
         If txtFileJPG.Text.Trim().Length = 0 Then
@@ -30,20 +30,20 @@ Partial Public Class frmJPGViewer
             Exit Sub
         End If
         ' Values above 99 or below 1 are rejected before resizing.
-        If sngPercent > 99 Then
+        If intPercent > 99 Then
             MessageBox.Show(Me, strMsgRangeError, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
-        ElseIf sngPercent < 1 Then
+        ElseIf intPercent < 1 Then
             MessageBox.Show(Me, strMsgRangeError, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         '
-        ResizeJPGFile(sngPercent, txtFileJPG.Text.Trim())
+        ResizeJPGFile(intPercent, txtFileJPG.Text.Trim())
         '
     End Sub
     Private Sub cmdResizeSaveAll_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdResizeSaveAll.Click
         'フォルダ内一括リサイズ
-        Dim sngPercent As Integer = pIn2Numeric(txtPercent.Text)
+        Dim intPercent As Integer = pIn2Numeric(txtPercent.Text)
         Dim strMsg As String = "%は、1～99の範囲です."
         '
         Dim msResult As Microsoft.VisualBasic.MsgBoxResult
@@ -51,9 +51,9 @@ Partial Public Class frmJPGViewer
         If txtFileJPG.Text.Trim().Length = 0 Then
             MessageBox.Show(Me, "JPGファイルが未設定です.", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtFileJPG.Focus()
-        ElseIf sngPercent > 99 Then
+        ElseIf intPercent > 99 Then
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf sngPercent < 1 Then
+        ElseIf intPercent < 1 Then
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             '
@@ -64,7 +64,7 @@ Partial Public Class frmJPGViewer
                 pShowMessageLabel(Me, lblMessage, True, "リサイズ中です...", 3)
                 Call pEnabledCommandBoutton(Me, False, False, True)
                 '
-                ResizeJPGFilesAll(sngPercent)
+                ResizeJPGFilesAll(intPercent)
             End If
         End If
         '
@@ -80,9 +80,9 @@ Partial Public Class frmJPGViewer
         If LstBookMark.Items.Count = 0 Then Exit Sub
         If LstBookMark.SelectedIndex = -1 Then Exit Sub
         Dim strBookInfo As String = LstBookMark.Text
-        Dim TargetFolder2 As String = txtFolder.Text
+        Dim strFolderPrev As String = txtFolder.Text
         Dim strFolderCurr As String = txtFolder.Text
-        Dim strCurrFileName As String = ""
+        Dim strCurrExtend As String = ""
         '
         Dim vntBk As String() = Nothing
         Dim strBKfile As String = ""
@@ -108,9 +108,9 @@ Partial Public Class frmJPGViewer
         If Not lstFileJPG.Visible Then    'ファイルリストが表示されていない場合
         Else
             strFolderCurr = pGetFilePathName2PathNameNet(strBKfile)
-            strCurrFileName = pGetFileName2ExtendNameNet(strBKfile)
+            strCurrExtend = pGetFileName2ExtendNameNet(strBKfile)
             ' The file list is reloaded only when the bookmark points into a different folder.
-            If TargetFolder2 <> strFolderCurr Then SetFolderToFileList(strFolderCurr, strCurrFileName)
+            If strFolderPrev <> strFolderCurr Then SetFolderToFileList(strFolderCurr, strCurrExtend)
             'フォルダ内移動フラグ
             JPGNextPrev(enumNextPrev.eCurr)
         End If
@@ -201,21 +201,21 @@ Partial Public Class frmJPGViewer
     Private Sub objBrightness_ValueChanged(eventSender As Object, eventArgs As EventArgs) Handles objBrightness.ValueChanged
         If txtFileJPG.Text.Length = 0 Then Exit Sub
         Dim strMsg As String = ""
-        Dim fs1 As System.IO.FileStream = Nothing
+        Dim fs As System.IO.FileStream = Nothing
         Try
             ' Every change reloads the file from disk, so the brightness is applied to the
             ' unmodified picture and repeated changes do not build on each other.
-            Dim b10 As Integer = Brightness10(objBrightness.Value)
+            Dim intBrightness10 As Integer = Brightness10(objBrightness.Value)
             ' The pictures replaced below are released once their successors are shown.
             Dim imgTemp As Image = objPicTemp.Image
             Dim imgPic As Image = objPic.Image
             '
-            fs1 = New System.IO.FileStream(txtFileJPG.Text, IO.FileMode.Open, IO.FileAccess.Read)
+            fs = New System.IO.FileStream(txtFileJPG.Text, IO.FileMode.Open, IO.FileAccess.Read)
             ' objPicTemp is sized before the image is loaded into it.
             CalcPicWH(objPicTemp, False, mbolJpgTate)
-            objPicTemp.Image = Image.FromStream(fs1)
-            fs1.Close()
-            objPic.Image = pJPGBrightness(objPicTemp.Image, b10)
+            objPicTemp.Image = Image.FromStream(fs)
+            fs.Close()
+            objPic.Image = pJPGBrightness(objPicTemp.Image, intBrightness10)
             If imgTemp IsNot Nothing Then imgTemp.Dispose()
             If imgPic IsNot Nothing Then imgPic.Dispose()
         Catch ex As Exception
@@ -224,7 +224,7 @@ Partial Public Class frmJPGViewer
             strMsg += vbCrLf & "のエラーがありました."
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
-            If fs1 IsNot Nothing Then fs1.Close()
+            If fs IsNot Nothing Then fs.Close()
         End Try
         '
     End Sub
@@ -491,11 +491,11 @@ Partial Public Class frmJPGViewer
     End Sub
 #End Region
 #Region "(D&Dイベント)"
-    Private Sub From_DragDrop(eventSender As Object, eventArgs As DragEventArgs) Handles Me.DragDrop
+    Private Sub frmJPGViewer_DragDrop(eventSender As Object, eventArgs As DragEventArgs) Handles Me.DragDrop
         Dim strFiles() As String = CType(eventArgs.Data.GetData(DataFormats.FileDrop), String())
         Dim intFileAttr As IO.FileAttributes = System.IO.File.GetAttributes("C:\")   '初期化値
         Dim strMsg As String = "ファイルは追加できません."
-        Dim blnChk As Integer = 0
+        Dim intChk As Integer = 0
         Dim strFileName As String = ""
         Dim strFolderCurr As String = pIn2String(txtFileJPG.Text, False, "", False).ToLower
         '
@@ -509,7 +509,7 @@ Partial Public Class frmJPGViewer
         ' items as they were.
         If strFiles.Length > 1 Then
             strMsg = "複数ファイルは処理できません."
-            GoTo Err_Renamed
+            GoTo CheckResult
         End If
         'PNG->JPG変換ボタン
         objMenuConvPngToJpg.Enabled = False
@@ -518,26 +518,26 @@ Partial Public Class frmJPGViewer
         intFileAttr = System.IO.File.GetAttributes(strFiles(0))
         If (intFileAttr And IO.FileAttributes.Directory) = IO.FileAttributes.Directory Then
             strMsg = "フォルダは処理できません."
-            GoTo Err_Renamed
+            GoTo CheckResult
         End If
         strFileName = pGetFileName2ExtendNameNet(strFiles(0))
         Select Case strFileName.ToLower
             Case "jpg"
                 '正常
-                blnChk = 1
+                intChk = 1
             Case "png", "bmp"
-                blnChk = 1
+                intChk = 1
                 'PNG->JPG変換ボタン
                 objMenuConvPngToJpg.Enabled = True
                 objMenuConvPngToJpgAll.Enabled = True
             Case Else
                 strMsg = "JPGファイル以外は処理できません."
-                GoTo Err_Renamed
+                GoTo CheckResult
         End Select
-' Reached by falling through and by every GoTo. blnChk is still 0 only on the error paths, which
+' Reached by falling through and by every GoTo. intChk is still 0 only on the error paths, which
 ' show strMsg.
-Err_Renamed:
-        If blnChk = 0 Then
+CheckResult:
+        If intChk = 0 Then
             MessageBox.Show(Me, strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         ElseIf strFolderCurr <> strFiles(0).ToLower Then
             'ファイルリスト初期化
@@ -558,7 +558,7 @@ Err_Renamed:
         Application.DoEvents()
     End Sub
 
-    Private Sub From_DragEnter(eventSender As Object, eventArgs As DragEventArgs) Handles Me.DragEnter
+    Private Sub frmJPGViewer_DragEnter(eventSender As Object, eventArgs As DragEventArgs) Handles Me.DragEnter
         '拡張出来ないファイルの時、動作しないようにする
         If eventArgs.Data.GetDataPresent(DataFormats.FileDrop) Then
             'コピーなどの場合

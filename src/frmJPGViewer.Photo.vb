@@ -14,8 +14,8 @@ Partial Public Class frmJPGViewer
         ' A trackbar at 0 would size the picture box to nothing, so zero falls back to 100%.
         If sngScale = 0 Then sngScale = 1
         Dim strMessage As String = ""                               'MessageBox表示文字列
-        Dim intPicHperW As Integer = basComm.pIn2Number(Me.txtJPGHeight.Text)         '画像縦横の広い方 height
-        Dim intPicPerH As Integer = basComm.pIn2Number(Me.txtJPGWidth.Text)         '画像縦横の広い方 height
+        Dim intPicH As Integer = basComm.pIn2Number(Me.txtJPGHeight.Text)         '画像の高さ
+        Dim intPicW As Integer = basComm.pIn2Number(Me.txtJPGWidth.Text)         '画像の幅
 
         ' The AutoScrollPosition getter returns negative offsets, but the setter expects positive
         ' ones, hence Math.Abs. The two lines after it then force both scrollbars back to the
@@ -29,8 +29,8 @@ Partial Public Class frmJPGViewer
 
         ' Both sides scale with the zoom, e.g. 4000 x 3000 at 50 becomes 2000 x 1500. The
         ' assignment to Integer rounds the product.
-        intPicHperW = intPicHperW * sngScale
-        intPicPerH = intPicPerH * sngScale
+        intPicH = intPicH * sngScale
+        intPicW = intPicW * sngScale
 
         Dim FS As System.IO.FileStream = Nothing
         Try
@@ -44,8 +44,8 @@ Partial Public Class frmJPGViewer
                 objPic.Image = Nothing
             End If
 
-            objPic.Height = intPicHperW
-            objPic.Width = intPicPerH
+            objPic.Height = intPicH
+            objPic.Width = intPicW
             ' Mono draws a decoded JPEG as nothing in a box of its very size; a Bitmap made from it is drawn.
             Using img As Image = System.Drawing.Image.FromStream(FS)
                 objPic.Image = New Bitmap(img)                      '画像をPictureBoxに表示
@@ -191,7 +191,7 @@ Partial Public Class frmJPGViewer
         Dim intX As Integer = basComm.pIn2Number(Me.txtX.Text) * basComm.pIn2Number(Me.txtScaleW.Text)                 'X座標
         Dim intY As Integer = basComm.pIn2Number(Me.txtY.Text) * basComm.pIn2Number(Me.txtScaleH.Text)                 'Y座標
         Dim strMessage As String = ""                               'MessageBox表示文字列
-        Dim colMemories As Color = Me.lblColorFont.BackColor        'Color
+        Dim colFont As Color = Me.lblColorFont.BackColor        'Color
         Dim fontSize As Integer = basComm.pIn2Number(Me.cmbFontSize.Text)
         Dim fontSizeORG As Integer = basComm.pIn2Number(Me.cmbFontSize.Text)
         ' A blank, zero or over-99 size is forced to 10 and written back to the combo box.
@@ -256,7 +256,7 @@ Partial Public Class frmJPGViewer
                 strSizeMem = strSizeMem & vbNewLine & "Font      = " & Me.cmbFontName.Text
                 strSizeMem = strSizeMem & vbNewLine & "FontSize  = " & Me.cmbFontSize.Text
                 strSizeMem = strSizeMem & vbNewLine & "FontH,W   = " & fontSizeChk.Height.ToString() & " , " & fontSizeChk.Width.ToString()
-                Call PugLog(strSizeMem)
+                Call DebugLog(strSizeMem)
             End If
 
             ' The font size is scaled from points on screen to the image's pixels, then reduced by
@@ -265,13 +265,13 @@ Partial Public Class frmJPGViewer
             ' handler reports it.
             fontSizeORG = Math.Ceiling(fontSize * sngScaleH) - 1
 
-            Dim bmp As Graphics = Nothing
+            Dim g As Graphics = Nothing
             Dim font As New Font(strFontName, fontSizeORG)
-            Dim myBrush As New SolidBrush(colMemories)
+            Dim myBrush As New SolidBrush(colFont)
             Try
 
-                bmp = Graphics.FromImage(objPic.Image)
-                bmp.DrawString(strChar, font, myBrush, intX, intY)
+                g = Graphics.FromImage(objPic.Image)
+                g.DrawString(strChar, font, myBrush, intX, intY)
 
                 ' The sample glyph is measured again with the scaled font, for the debug log only.
                 fontSizeChk = gChk.MeasureString(strMemoChk, font, intPicHperW, strformatChk)
@@ -280,7 +280,7 @@ Partial Public Class frmJPGViewer
                     strSizeMem = "----------Put"
                     strSizeMem = strSizeMem & vbNewLine & "FontSize  = " & fontSizeORG
                     strSizeMem = strSizeMem & vbNewLine & "FontH,W   = " & fontSizeChk.Height.ToString() & " , " & fontSizeChk.Width.ToString()
-                    Call PugLog(strSizeMem)
+                    Call DebugLog(strSizeMem)
                 End If
 
 
@@ -295,10 +295,9 @@ Partial Public Class frmJPGViewer
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Exclamation)
             Finally
-                If bmp IsNot Nothing Then bmp.Dispose()
+                If g IsNot Nothing Then g.Dispose()
                 myBrush.Dispose()
                 font.Dispose()
-                colMemories = Nothing
 
             End Try
         Catch ex As Exception
@@ -321,17 +320,17 @@ Partial Public Class frmJPGViewer
     ''' </summary>
     ''' <param name="strFile">[in] ファイルの絶対パス</param>
     Private Sub JPGView(ByVal strFile As String, Optional ByVal bolPutMessage As Boolean = True)
-        Dim fs5 As System.IO.FileStream = Nothing
+        Dim fs As System.IO.FileStream = Nothing
         Dim strMessage As String = ""                    'MessageBox表示文字列
 
         Dim infJPG As New basJPGInfo.pinfJPG             'JPGの情報
         Dim strIdo As String = ""
-        Dim strZumen As String = ""
+        Dim strKeido As String = ""
         Dim strIdoMap As String = ""
-        Dim strZumenMap As String = ""
+        Dim strKeidoMap As String = ""
         Dim strHTML As String = ""
-        Dim strZumenURL As String = ""
-        Dim strAddress As String = ""
+        Dim strAddressName As String = ""
+        Dim strPrif As String = ""
 
         lblEditSave.Visible = False
         txtFolder.Text = basFile.pGetFilePathName2PathNameNet(strFile)
@@ -401,26 +400,26 @@ Partial Public Class frmJPGViewer
 
                     If infJPG.dblIdo > 0 Then
                         strIdo = infJPG.dblIdo.ToString("0.00")
-                        strZumen = infJPG.dblKeido.ToString("0.00")
+                        strKeido = infJPG.dblKeido.ToString("0.00")
                         strIdoMap = infJPG.dblIdo.ToString("0.0000")
-                        strZumenMap = infJPG.dblKeido.ToString("0.0000")
+                        strKeidoMap = infJPG.dblKeido.ToString("0.0000")
                         strMessage = strMessage & vbNewLine
                         strMessage = strMessage & vbNewLine & " 緯度     : " & strIdo
-                        strMessage = strMessage & vbNewLine & " 経度     : " & strZumen
+                        strMessage = strMessage & vbNewLine & " 経度     : " & strKeido
                         '----- mapの表示前に緯度経度から住所名を取得する.
 
                         Me.txtGoogleURL.Text = GetURLgoogleMap(infJPG.dblIdo, infJPG.dblKeido)
                         ' The address lookup is skipped when the position, rounded to 2 decimals,
                         ' matches the previous photo. Photos taken a few hundred metres apart
                         ' therefore keep the earlier address text.
-                        If strIdo = mstrIdo And strZumen = mstrKeido Then
+                        If strIdo = mstrIdo And strKeido = mstrKeido Then
                             '
                         Else
-                            basComm.pRetVal = basYahooAPI.pYahooIdoKeido2AddressName(infJPG.dblIdo, infJPG.dblKeido, strZumenURL, strAddress)
+                            basComm.pRetVal = basYahooAPI.pYahooIdoKeido2AddressName(infJPG.dblIdo, infJPG.dblKeido, strAddressName, strPrif)
                             If basComm.pRetVal = basComm.eRetCode.failed Then
                                 Me.lblMessageAddress.Text = " 取得失敗 "
                             Else
-                                lblMessageAddress.Text = strZumenURL
+                                lblMessageAddress.Text = strAddressName
                             End If
                         End If
 
@@ -428,18 +427,18 @@ Partial Public Class frmJPGViewer
                         Else
                             ' The map is redrawn only when the position changes at 4 decimals, a
                             ' finer test than the one for the address.
-                            If strIdoMap = mstrIdoMap And strZumenMap = mstrKeidoMap Then
+                            If strIdoMap = mstrIdoMap And strKeidoMap = mstrKeidoMap Then
                                 '
                             Else
                                 strHTML = MapsBingV8(infJPG.dblIdo, infJPG.dblKeido, 15, "", False, objFMap.objWeb.Height, objFMap.objWeb.Width)
                                 Me.objFMap.objWeb.ScriptErrorsSuppressed = True
                                 Me.objFMap.objWeb.Refresh()
                                 objFMap.objWeb.DocumentText = strHTML
-                                If strAddress.Length = 0 Then
+                                If strPrif.Length = 0 Then
                                 Else
-                                    ' strAddress is filled only when the lookup ran above. After a
+                                    ' strPrif is filled only when the lookup ran above. After a
                                     ' skipped lookup it is empty and the title is left unchanged.
-                                    objFMap.Text = Me.lblMessageAddress.Text.Replace(strAddress, "")
+                                    objFMap.Text = Me.lblMessageAddress.Text.Replace(strPrif, "")
                                 End If
                                 ' This lets the browser control process the new DocumentText
                                 ' before the method continues.
@@ -451,9 +450,9 @@ Partial Public Class frmJPGViewer
                         ' map on later for the same position will not redraw it until the position
                         ' changes.
                         mstrIdo = strIdo
-                        mstrKeido = strZumen
+                        mstrKeido = strKeido
                         mstrIdoMap = strIdoMap
-                        mstrKeidoMap = strZumenMap
+                        mstrKeidoMap = strKeidoMap
                         Me.lblMessageAddress.Visible = True
 
                         System.Windows.Forms.Application.DoEvents()
@@ -483,15 +482,15 @@ Partial Public Class frmJPGViewer
                         Call jpgDrawPhotoZoom(strFile)
                     Else
                         Me.objBrightness.Value = 0
-                        fs5 = New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
+                        fs = New System.IO.FileStream(strFile, FileMode.Open, FileAccess.Read)
                         ' The previous picture is released before the new one replaces it.
                         If Me.objPic.Image IsNot Nothing Then Me.objPic.Image.Dispose()
                         Me.objPic.Image = Nothing
                         If Me.ChkString.Checked Then
                             Call CalcPicWH(Me.objPic, True, False)
-                            Me.objPic.Image = System.Drawing.Bitmap.FromStream(fs5)      'jpgをPictureBoxに表示
+                            Me.objPic.Image = System.Drawing.Bitmap.FromStream(fs)      'jpgをPictureBoxに表示
                         Else
-                            Dim imgJPG As System.Drawing.Image = System.Drawing.Image.FromStream(fs5)
+                            Dim imgJPG As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
                             If infJPG.bolTate Then
                                 ' Portrait photos are turned 90 degrees clockwise before they are
                                 ' scaled into the box.
@@ -512,7 +511,7 @@ Partial Public Class frmJPGViewer
                             ' this reduced bitmap.
                             Me.objPic.Image = bmp
                         End If
-                        fs5.Close()
+                        fs.Close()
                     End If
                 End If
             Catch ex As Exception
@@ -523,7 +522,7 @@ Partial Public Class frmJPGViewer
                                 MessageBoxButtons.OK, _
                                 MessageBoxIcon.Exclamation)
             Finally
-                If fs5 IsNot Nothing Then fs5.Close()
+                If fs IsNot Nothing Then fs.Close()
             End Try
             If bolPutMessage Then
                 Call basCommForm.pShowMessageLabel(Me, lblMessage, False, "読込中です...", 3)
@@ -778,20 +777,20 @@ Partial Public Class frmJPGViewer
     End Sub
 
     Private Sub SetColorToLabel(ByVal objLabel As Label)
-        Dim Col As New ColorDialog
+        Dim dlgColor As New ColorDialog
         ' The dialog always starts from the font colour, whichever label is being set.
-        Col.Color = Me.lblColorFont.BackColor
-        Col.AllowFullOpen = False
-        Col.FullOpen = False
-        Col.AnyColor = True
-        Col.SolidColorOnly = True
+        dlgColor.Color = Me.lblColorFont.BackColor
+        dlgColor.AllowFullOpen = False
+        dlgColor.FullOpen = False
+        dlgColor.AnyColor = True
+        dlgColor.SolidColorOnly = True
         ' ColorDialog takes custom colours as integers in the 0x00BBGGRR layout.
-        Col.CustomColors = New Integer() {&H8040FF, &HFF8040, &H80FF40, &H4080FF} 'AddCustomColor
-        Col.ShowHelp = True
-        If Col.ShowDialog = DialogResult.OK Then
-            objLabel.BackColor = Col.Color
+        dlgColor.CustomColors = New Integer() {&H8040FF, &HFF8040, &H80FF40, &H4080FF} 'AddCustomColor
+        dlgColor.ShowHelp = True
+        If dlgColor.ShowDialog = DialogResult.OK Then
+            objLabel.BackColor = dlgColor.Color
         End If
-        Col.Dispose()
+        dlgColor.Dispose()
     End Sub
 
 

@@ -5,7 +5,7 @@ Imports System.Reflection
 ''' (XDG_CONFIG_HOME, which Mono's ApplicationData follows), the form shown through its own code,
 ''' and a timer that closes each message box, recording its text and answering Yes or OK.
 ''' The folder is a copy of stubs/windows, the folder the program starts in, and is on PATH: its
-''' C:\ stands in for the Windows drive, which From_DragDrop reads first, and Paint and Explorer.
+''' C:\ stands in for the Windows drive, which frmJPGViewer_DragDrop reads first, and Paint and Explorer.
 ''' </summary>
 Friend Class FormDriver
     Implements IDisposable
