@@ -63,8 +63,6 @@ Partial Public Class frmJPGViewer
         Me.Text = Me.Text & " ver:" & pGetAppVersion(True)
         Me.AllowDrop = True
         txtFolder.Visible = False
-        txtFolder.Visible = False
-        txtFolder.Visible = False
         txtFileJPG.ReadOnly = True
         lblMessage.Visible = False
         PanPut.Visible = False

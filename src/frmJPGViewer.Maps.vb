@@ -120,7 +120,6 @@ Partial Public Class frmJPGViewer
         strBing = strBing & "    var pin = new Microsoft.Maps.Pushpin(map.getCenter(), { text: '!' });" & vbCrLf
         strBing = strBing & "    map.entities.push(pin);" & vbCrLf
 
-        strBing = strBing & ""
         '2015/12/03
         strBing = strBing & "    var mapClick = Microsoft.Maps.Events.addHandler(map, 'click', function(e) {" & vbCrLf
         strBing = strBing & "    var point = new Microsoft.Maps.Point(e.getX(), e.getY());" & vbCrLf
